@@ -5,10 +5,11 @@ Imports System.Collections.ObjectModel
 Public Class Procesos_hoteles
     Inherits System.Web.UI.Page
     ''' <summary>
-    ''' Paths are built by plain concatenation, so this base must keep its trailing backslash. For
-    ''' example, "C:\adjuntos_hoteles\" + "123" gives "C:\adjuntos_hoteles\123".
+    ''' Paths are built by plain concatenation, so this base must keep its trailing separator. For
+    ''' example, "C:\adjuntos_hoteles\" + "123" gives "C:\adjuntos_hoteles\123". The setting
+    ''' "rutaAdjuntos" of Web.config, where there is one, is used instead.
     ''' </summary>
-    Public str_rutFileNew As String = "C:\adjuntos_hoteles\"
+    Public str_rutFileNew As String = If(System.Configuration.ConfigurationManager.AppSettings("rutaAdjuntos"), "C:\adjuntos_hoteles\")
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' A missing session value compares as False, so requests without a login session are
         ' redirected.
@@ -175,7 +176,7 @@ Public Class Procesos_hoteles
         'Aplicar ruta a la busqueda de archivos en el directorio
         If RutaDentroDeBase(str_rutExp) AndAlso My.Computer.FileSystem.DirectoryExists(str_rutExp) Then
             'Realizar el conteo
-            fileList = My.Computer.FileSystem.GetFiles(str_rutExp + "\")
+            fileList = My.Computer.FileSystem.GetFiles(str_rutExp + Path.DirectorySeparatorChar)
 
             ' The first listing only tests that the folder has files. The loop uses a second
             ' listing of the same folder.
@@ -183,11 +184,10 @@ Public Class Procesos_hoteles
                 fileList2 = My.Computer.FileSystem.GetFiles(str_rutExp)
 
                 For Each filelc As Object In fileList2
-                    result2 = Split(filelc.ToString, "\")
-                    ' Index 3 is the file name only while the path is exactly base, booking folder
-                    ' and file. For example, "C:\adjuntos_hoteles\123\a.pdf" splits into "C:",
-                    ' "adjuntos_hoteles", "123", "a.pdf".
-                    strnameArch = result2(3)
+                    result2 = Split(filelc.ToString, Path.DirectorySeparatorChar)
+                    ' The last segment is the file name. For example, "C:\adjuntos_hoteles\123\a.pdf"
+                    ' splits into "C:", "adjuntos_hoteles", "123", "a.pdf".
+                    strnameArch = result2(UBound(result2))
                     dtarchivos.Rows.Add(strnameArch)
                 Next
                 'Dar valor ala información de las controles, asignar la variable a el gridview
@@ -219,7 +219,7 @@ Public Class Procesos_hoteles
                     ' The booking folder and the final file path are both checked, so a file name
                     ' cannot point outside the base folder.
                     If Not RutaDentroDeBase(str_rutfile) OrElse String.IsNullOrEmpty(str_nomArch) _
-                        OrElse Not RutaDentroDeBase(str_rutfile + "\" + str_nomArch) Then
+                        OrElse Not RutaDentroDeBase(str_rutfile + Path.DirectorySeparatorChar + str_nomArch) Then
                         dv_successID.Visible = False
                         dv_errorID.Visible = True
                         lbl_errorID.Text = "No existe el directorio."
@@ -231,7 +231,7 @@ Public Class Procesos_hoteles
                         My.Computer.FileSystem.CreateDirectory(str_rutfile)
                     End If
                     'Adjuntar archivo
-                    File_archID.PostedFile.SaveAs(str_rutfile + "\" + str_nomArch)
+                    File_archID.PostedFile.SaveAs(str_rutfile + Path.DirectorySeparatorChar + str_nomArch)
                     'Verificar si se realizo la la creación y carga del archivo
                     ListarArchivos(txt_expID.Text)
                     ' Set after the relisting, which hides the success panel when its folder check

@@ -1,0 +1,3 @@
+Public Class ctr_header
+    Inherits System.Web.UI.UserControl
+End Class

@@ -1,0 +1,3 @@
+Public Class ctr_sidebar
+    Inherits System.Web.UI.UserControl
+End Class

@@ -1,0 +1,1 @@
+../stubs/login.aspx

@@ -1,0 +1,3 @@
+Public Class sidebar_right
+    Inherits System.Web.UI.UserControl
+End Class
