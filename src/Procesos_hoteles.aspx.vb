@@ -55,8 +55,12 @@ Public Class Procesos_hoteles
 
         'Crear un nuevo objeto que almacenara la ejecución del try
         tablea = New DataTable
-        ' Only the first matching row is shown. With no row, or on any query error, the fields are
-        ' left as they were.
+        ' Only the first matching row is shown. The fields are emptied first, so with no row, or on a
+        ' query error, no earlier booking's values are left in them.
+        Me.inp_clienteID.Value = ""
+        Me.inp_proveeID.Value = ""
+        Me.inp_fecinID.Value = ""
+        Me.inp_fecoutID.Value = ""
         Try
             'Llenar el origen de datos
             cryateda.Fill(tablea)
@@ -78,6 +82,9 @@ Public Class Procesos_hoteles
 
         Catch ex As Exception
             'Si hay un error
+            dv_successID.Visible = False
+            dv_errorID.Visible = True
+            lbl_errorID.Text = "Error. : " + ex.ToString
         End Try
     End Sub
     Public Sub datospax(strexp As String)
@@ -99,6 +106,7 @@ Public Class Procesos_hoteles
 
         'Crear un nuevo objeto que almacenara la ejecución del try
         tablea = New DataTable
+        Me.inp_paxID.Value = ""
         Try
             'Llenar el origen de datos
             cryateda.Fill(tablea)
@@ -116,6 +124,9 @@ Public Class Procesos_hoteles
 
         Catch ex As Exception
             'Si hay un error
+            dv_successID.Visible = False
+            dv_errorID.Visible = True
+            lbl_errorID.Text = "Error. : " + ex.ToString
         End Try
     End Sub
     Public Sub datosfact(strexp As String)
@@ -138,6 +149,8 @@ Public Class Procesos_hoteles
 
         'Crear un nuevo objeto que almacenara la ejecución del try
         tablea = New DataTable
+        Me.inp_factqvID.Value = ""
+        Me.inp_odnpagoID.Value = ""
         Try
             'Llenar el origen de datos
             cryateda.Fill(tablea)
@@ -154,6 +167,9 @@ Public Class Procesos_hoteles
 
         Catch ex As Exception
             'Si hay un error
+            dv_successID.Visible = False
+            dv_errorID.Visible = True
+            lbl_errorID.Text = "Error. : " + ex.ToString
         End Try
     End Sub
     Public Sub ListarArchivos(strexp As String)
@@ -197,8 +213,10 @@ Public Class Procesos_hoteles
 
             End If
         Else
-            ' Only a missing folder, or one outside the base, reports an error. An empty folder
-            ' just skips binding.
+            ' Only a missing folder, or one outside the base, reports an error, and the list is
+            ' emptied so no earlier booking's files stay in it. An empty folder just skips binding.
+            Grdvw_archID.DataSource = dtarchivos
+            Grdvw_archID.DataBind()
             dv_successID.Visible = False
             dv_errorID.Visible = True
             lbl_errorID.Text = "No existe el directorio."
@@ -242,6 +260,7 @@ Public Class Procesos_hoteles
 
                 Catch ex As Exception
                     ' Catches failures from creating the folder, saving the file or relisting.
+                    dv_successID.Visible = False
                     dv_errorID.Visible = True
                     lbl_errorID.Text = "Error. : " + ex.ToString
                 End Try

@@ -47,10 +47,12 @@ Public Class SitioTests
     End Sub
 
     <Fact>
-    Public Sub ElExpedienteLlenaLosSieteCampos()
+    Public Sub ElExpedienteLlenaLosSieteCamposYUnoSinFilasLosVacia()
+        Dim campos = {"inp_clienteID", "inp_proveeID", "inp_fecinID", "inp_fecoutID", "inp_paxID", "inp_factqvID", "inp_odnpagoID"}
         Enviar("T-100", "txt_expID")
-        Assert.Equal({"Cliente Prueba", "Hotel Prueba", "2027-03-01", "2027-03-04", "Eva Ruiz", "F-1", "OP-1"},
-                     {Campo("inp_clienteID"), Campo("inp_proveeID"), Campo("inp_fecinID"), Campo("inp_fecoutID"), Campo("inp_paxID"), Campo("inp_factqvID"), Campo("inp_odnpagoID")})
+        Assert.Equal({"Cliente Prueba", "Hotel Prueba", "2027-03-01", "2027-03-04", "Eva Ruiz", "F-1", "OP-1"}, campos.Select(AddressOf Campo))
+        Enviar("T-999", "txt_expID")
+        Assert.All(campos.Select(AddressOf Campo), Sub(valor) Assert.Equal("", valor))
     End Sub
 
     <Fact>
@@ -63,7 +65,7 @@ Public Class SitioTests
     End Sub
 
     <Fact>
-    Public Sub AdjuntaDosArchivosYLosLista()
+    Public Sub AdjuntaDosArchivosYLosListaSoloEnSuExpediente()
         If Directory.Exists(Base & "T-300") Then Directory.Delete(Base & "T-300", True)
         Enviar("T-300", "btnadjID", "a.txt")
         Enviar("T-300", "btnadjID", "b.txt")
@@ -72,6 +74,8 @@ Public Class SitioTests
         Assert.Contains("<td>b.txt</td>", pagina)
         Assert.Equal("contenido de b.txt", File.ReadAllText(Base & "T-300/b.txt"))
         Assert.True(File.Exists(Base & "T-300/a.txt"))
+        Enviar("T-200", "txt_expID")
+        Assert.DoesNotContain("<td>a.txt</td>", pagina)
     End Sub
 
     <Fact>
