@@ -9,6 +9,8 @@ Public Class SitioTests
     Private Const Base As String = "/var/tmp/adjuntos_hoteles/"
     Private ReadOnly cliente As New HttpClient With {.BaseAddress = New Uri("http://127.0.0.1:8080/")}
     Private pagina As String
+    ' The seven lookup fields, which the page fills and keeps read-only.
+    Private Shared ReadOnly Campos As String() = {"inp_clienteID", "inp_proveeID", "inp_fecinID", "inp_fecoutID", "inp_paxID", "inp_factqvID", "inp_odnpagoID"}
 
     ' Signs in through login.aspx, which goes on to the processes page.
     Public Sub New()
@@ -40,7 +42,7 @@ Public Class SitioTests
         Dim respuesta = anonimo.GetAsync("http://127.0.0.1:8080/Procesos_hoteles.aspx").Result
         Assert.Equal(HttpStatusCode.Redirect, respuesta.StatusCode)
         Assert.EndsWith("login.aspx", respuesta.Headers.Location.ToString())
-        For Each id In {"inp_factqvID", "inp_odnpagoID", "inp_clienteID", "inp_proveeID", "inp_paxID", "inp_fecinID", "inp_fecoutID"}
+        For Each id In Campos
             Assert.Matches("id=""" & id & """[^>]*disabled=""disabled""", pagina)
         Next
         Assert.DoesNotMatch("id=""txt_expID""[^>]*disabled", pagina)
@@ -48,11 +50,10 @@ Public Class SitioTests
 
     <Fact>
     Public Sub ElExpedienteLlenaLosSieteCamposYUnoSinFilasLosVacia()
-        Dim campos = {"inp_clienteID", "inp_proveeID", "inp_fecinID", "inp_fecoutID", "inp_paxID", "inp_factqvID", "inp_odnpagoID"}
         Enviar("T-100", "txt_expID")
-        Assert.Equal({"Cliente Prueba", "Hotel Prueba", "2027-03-01", "2027-03-04", "Eva Ruiz", "F-1", "OP-1"}, campos.Select(AddressOf Campo))
+        Assert.Equal({"Cliente Prueba", "Hotel Prueba", "2027-03-01", "2027-03-04", "Eva Ruiz", "F-1", "OP-1"}, Campos.Select(AddressOf Campo))
         Enviar("T-999", "txt_expID")
-        Assert.All(campos.Select(AddressOf Campo), Sub(valor) Assert.Equal("", valor))
+        Assert.All(Campos.Select(AddressOf Campo), Sub(valor) Assert.Equal("", valor))
     End Sub
 
     <Fact>
