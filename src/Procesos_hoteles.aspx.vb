@@ -34,7 +34,7 @@ Public Class Procesos_hoteles
     End Sub
     'Buscar datos hotel
     Public Sub datosHoteles(strexp As String)
-        Dim cryateda As SqlDataAdapter
+        Dim adaptador As SqlDataAdapter
         Dim tablea As DataTable
         Dim sqlINa As String
 
@@ -48,9 +48,9 @@ Public Class Procesos_hoteles
         sqlINa = "select No_expediente, Cliente, Hotel, Fecha_Check_In, Fecha_Check_Out from dbo.Ficha_Hoteles " _
         & "where No_expediente = @exp"
         'Assignar el origen de datos y cadena de conexión a un adaptador
-        cryateda = New SqlDataAdapter(sqlINa, Constantes._str_Conexion)
+        adaptador = New SqlDataAdapter(sqlINa, Constantes._str_Conexion)
         ' The booking file number goes in as a parameter, never into the SQL text.
-        cryateda.SelectCommand.Parameters.AddWithValue("@exp", strexp)
+        adaptador.SelectCommand.Parameters.AddWithValue("@exp", strexp)
 
 
         'Crear un nuevo objeto que almacenara la ejecución del try
@@ -63,7 +63,7 @@ Public Class Procesos_hoteles
         Me.inp_fecoutID.Value = ""
         Try
             'Llenar el origen de datos
-            cryateda.Fill(tablea)
+            adaptador.Fill(tablea)
 
             'Si el origen de datos tiene datos
             If tablea.Rows.Count > 0 Then
@@ -88,7 +88,7 @@ Public Class Procesos_hoteles
         End Try
     End Sub
     Public Sub datospax(strexp As String)
-        Dim cryateda As SqlDataAdapter
+        Dim adaptador As SqlDataAdapter
         Dim tablea As DataTable
         Dim sqlINa As String
 
@@ -101,15 +101,15 @@ Public Class Procesos_hoteles
         & "where No_expediente = @exp"
 
         'Assignar el origen de datos y cadena de conexión a un adaptador
-        cryateda = New SqlDataAdapter(sqlINa, Constantes._str_Conexion)
-        cryateda.SelectCommand.Parameters.AddWithValue("@exp", strexp)
+        adaptador = New SqlDataAdapter(sqlINa, Constantes._str_Conexion)
+        adaptador.SelectCommand.Parameters.AddWithValue("@exp", strexp)
 
         'Crear un nuevo objeto que almacenara la ejecución del try
         tablea = New DataTable
         Me.inp_paxID.Value = ""
         Try
             'Llenar el origen de datos
-            cryateda.Fill(tablea)
+            adaptador.Fill(tablea)
 
             'Si el origen de datos tiene datos
             If tablea.Rows.Count > 0 Then
@@ -130,7 +130,7 @@ Public Class Procesos_hoteles
         End Try
     End Sub
     Public Sub datosfact(strexp As String)
-        Dim cryateda As SqlDataAdapter
+        Dim adaptador As SqlDataAdapter
         Dim tablea As DataTable
         Dim sqlINa As String
 
@@ -144,8 +144,8 @@ Public Class Procesos_hoteles
         & "where No_expediente = @exp"
         'Assignar el origen de datos y cadena de conexión a un adaptador
 
-        cryateda = New SqlDataAdapter(sqlINa, Constantes._str_Conexion)
-        cryateda.SelectCommand.Parameters.AddWithValue("@exp", strexp)
+        adaptador = New SqlDataAdapter(sqlINa, Constantes._str_Conexion)
+        adaptador.SelectCommand.Parameters.AddWithValue("@exp", strexp)
 
         'Crear un nuevo objeto que almacenara la ejecución del try
         tablea = New DataTable
@@ -153,7 +153,7 @@ Public Class Procesos_hoteles
         Me.inp_odnpagoID.Value = ""
         Try
             'Llenar el origen de datos
-            cryateda.Fill(tablea)
+            adaptador.Fill(tablea)
 
             'Si el origen de datos tiene datos
             If tablea.Rows.Count > 0 Then
