@@ -199,8 +199,8 @@ Public Class Procesos_hoteles
             If fileList.Count >= 1 Then
                 fileList2 = My.Computer.FileSystem.GetFiles(str_rutExp)
 
-                For Each filelc As Object In fileList2
-                    result2 = Split(filelc.ToString, Path.DirectorySeparatorChar)
+                For Each filelc As String In fileList2
+                    result2 = Split(filelc, Path.DirectorySeparatorChar)
                     ' The last segment is the file name. For example, "C:\adjuntos_hoteles\123\a.pdf"
                     ' splits into "C:", "adjuntos_hoteles", "123", "a.pdf".
                     strnameArch = result2(UBound(result2))
@@ -209,8 +209,6 @@ Public Class Procesos_hoteles
                 'Dar valor ala información de las controles, asignar la variable a el gridview
                 Grdvw_archID.DataSource = dtarchivos
                 Grdvw_archID.DataBind()
-            Else
-
             End If
         Else
             ' Only a missing folder, or one outside the base, reports an error, and the list is
@@ -281,10 +279,10 @@ Public Class Procesos_hoteles
     ''' Each lookup is independent, so a failure or missing row in one leaves the others filled.
     ''' </summary>
     Private Sub txt_expID_TextChanged(sender As Object, e As EventArgs) Handles txt_expID.TextChanged
-        datosHoteles((Me.txt_expID.Text))
-        datospax((Me.txt_expID.Text))
-        datosfact((Me.txt_expID.Text))
-        ListarArchivos((Me.txt_expID.Text))
+        datosHoteles(Me.txt_expID.Text)
+        datospax(Me.txt_expID.Text)
+        datosfact(Me.txt_expID.Text)
+        ListarArchivos(Me.txt_expID.Text)
 
     End Sub
     Private Sub btnadjID_ServerClick(sender As Object, e As EventArgs) Handles btnadjID.ServerClick
